@@ -1643,6 +1643,15 @@ namespace WebBrowser_1
 		}
 		#endregion
 
+		/// <summary>
+		/// The application's main entry point.
+		/// </summary>
+		[STAThread]
+		static void Main() 
+		{
+			Application.Run(new Form1());
+		}
+
 		private void Form1_Load(object sender, System.EventArgs e)
 		{
 			// Removing the old result at startup means TEMP_GPS.txt exists after exit only if Save
