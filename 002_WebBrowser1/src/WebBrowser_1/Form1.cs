@@ -548,7 +548,7 @@ namespace WebBrowser_1
 			this.label3.Name = "label3";
 			this.label3.Size = new System.Drawing.Size(26, 12);
 			this.label3.TabIndex = 57;
-			this.label3.Text = "Lat: ";
+			this.label3.Text = "Lng: ";
 			// 
 			// label2
 			// 
@@ -557,7 +557,7 @@ namespace WebBrowser_1
 			this.label2.Name = "label2";
 			this.label2.Size = new System.Drawing.Size(30, 12);
 			this.label2.TabIndex = 56;
-			this.label2.Text = "Lng: ";
+			this.label2.Text = "Lat: ";
 			// 
 			// label7
 			// 
@@ -686,7 +686,7 @@ namespace WebBrowser_1
 			this.label5.Name = "label5";
 			this.label5.Size = new System.Drawing.Size(23, 12);
 			this.label5.TabIndex = 68;
-			this.label5.Text = "Lat:";
+			this.label5.Text = "Lng:";
 			// 
 			// label21
 			// 
@@ -704,7 +704,7 @@ namespace WebBrowser_1
 			this.label1.Name = "label1";
 			this.label1.Size = new System.Drawing.Size(27, 12);
 			this.label1.TabIndex = 67;
-			this.label1.Text = "Lng:";
+			this.label1.Text = "Lat:";
 			// 
 			// txtBox_Query_TM2_LatDegree
 			// 
