@@ -61,17 +61,21 @@ namespace WebBrowser_1.Tests
 			Assert.Equal("", gps["txtBox_ResultAddress"]);
 		}
 
+		// Degrees, minutes and seconds given as "deg;min;sec".
+		private void TypeTM2(string lng, string lngDirection, string lat, string latDirection)
+		{
+			var values = (lng + ";" + lat).Split(';');
+			var boxes = new[] { "LngDegree", "LngMinute", "LngSecond", "LatDegree", "LatMinute", "LatSecond" };
+			for (var i = 0; i < boxes.Length; i++)
+				gps["txtBox_Query_TM2_" + boxes[i]] = values[i];
+			gps["txtBox_Query_TM2_LngDirection"] = lngDirection;
+			gps["txtBox_Query_TM2_LatDirection"] = latDirection;
+		}
+
 		[Fact]
 		public void SearchByTM2TurnsDegreesMinutesSecondsIntoTheSignedPoint()
 		{
-			gps["txtBox_Query_TM2_LngDegree"] = "45";
-			gps["txtBox_Query_TM2_LngMinute"] = "7";
-			gps["txtBox_Query_TM2_LngSecond"] = "30";
-			gps["txtBox_Query_TM2_LngDirection"] = "w";
-			gps["txtBox_Query_TM2_LatDegree"] = "22";
-			gps["txtBox_Query_TM2_LatMinute"] = "30";
-			gps["txtBox_Query_TM2_LatSecond"] = "0";
-			gps["txtBox_Query_TM2_LatDirection"] = "s";
+			TypeTM2("45;7;30", "w", "22;30;0", "s");
 			gps.Click("btnTM2Search");
 			Assert.Equal(new[] { "Corcovado Rio de Janeiro Brazil", "-22.5", "-45.125", "22", "30", "0", "S", "45", "7", "30", "W" }, Result);
 		}
@@ -79,18 +83,12 @@ namespace WebBrowser_1.Tests
 		[Fact]
 		public void SearchByTM2RejectsABadDirectionOrANonNumber()
 		{
-			gps["txtBox_Query_TM2_LngDegree"] = "45";
-			gps["txtBox_Query_TM2_LngMinute"] = "7";
-			gps["txtBox_Query_TM2_LngSecond"] = "30";
-			gps["txtBox_Query_TM2_LatDegree"] = "22";
-			gps["txtBox_Query_TM2_LatMinute"] = "30";
-			gps["txtBox_Query_TM2_LatSecond"] = "0";
-			gps["txtBox_Query_TM2_LngDirection"] = "X";
+			TypeTM2("45;7;30", "X", "22;30;0", "N");
 			gps.Click("btnTM2Search");
 			Assert.Equal(new[] { InputError }, gps.Messages);
 			Assert.Equal(new[] { "", "", "45" }, new[] { gps["txtBox_Query_TM2_LngDirection"], gps["txtBox_Query_TM2_LatDirection"], gps["txtBox_Query_TM2_LngDegree"] });
 
-			gps["txtBox_Query_TM2_LatMinute"] = "half";
+			TypeTM2("45;7;30", "E", "22;half;0", "N");
 			gps.Click("btnTM2Search");
 			Assert.Equal(new[] { InputError, InputError }, gps.Messages);
 			Assert.All(new[] { "Lng", "Lat" }.SelectMany(c => new[] { "Degree", "Minute", "Second" }.Select(f => gps["txtBox_Query_TM2_" + c + f])), Assert.Empty);
