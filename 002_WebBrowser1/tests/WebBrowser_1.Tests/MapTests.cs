@@ -11,12 +11,11 @@ namespace WebBrowser_1.Tests
 	// centre at start is 23.69781, 120.960515, and 100 pixels are one degree.
 	public class MapTests : IDisposable
 	{
-		private static readonly string Result = Path.Combine(GpsForm.Folder, "TEMP_GPS.txt");
 		private readonly GpsForm gps;
 
 		public MapTests()
 		{
-			File.WriteAllText(Result, "old");
+			File.WriteAllText(GpsForm.Result, "old");
 			gps = new GpsForm();
 		}
 
@@ -32,7 +31,7 @@ namespace WebBrowser_1.Tests
 		[Fact]
 		public void StartLoadsTheMapPageAndRemovesTheOldResult()
 		{
-			Assert.False(File.Exists(Result));
+			Assert.False(File.Exists(GpsForm.Result));
 			Assert.NotNull(gps.Get<WebBrowser>("webBrowser1").Document.GetElementById("DrawPolyLineBtn"));
 		}
 
@@ -80,7 +79,6 @@ namespace WebBrowser_1.Tests
 	public class AreaStartTests
 	{
 		internal const string Child = "FORM1_AREA_START";
-		private static readonly string SavedPoint = Path.Combine(GpsForm.Folder, "Default_GPS_Point.txt");
 
 		// In a copy of this executable started with the four arguments: after the form's start-up
 		// timer, clicks the map's centre and prints the top-left corner and the clicked point.
@@ -117,14 +115,14 @@ namespace WebBrowser_1.Tests
 		[Fact]
 		public void FourZeroArgumentsUseTheSavedPoint()
 		{
-			File.WriteAllText(SavedPoint, "10.5|-20.25\n");
+			File.WriteAllText(GpsForm.SavedPoint, "10.5|-20.25\n");
 			Assert.Equal("10.5|-20.25|10.500000|-20.250000", StartWithZeros());
 		}
 
 		[Fact]
 		public void FourZeroArgumentsWithNoSavedPointUseTheFixedCentre()
 		{
-			File.Delete(SavedPoint);
+			File.Delete(GpsForm.SavedPoint);
 			Assert.Equal("23.69781|120.960515|23.697810|120.960515", StartWithZeros());
 		}
 
@@ -133,8 +131,7 @@ namespace WebBrowser_1.Tests
 		[Fact]
 		public void AnAreaFromTheArgumentsFillsTheCornersAndIsSavedAsGiven()
 		{
-			var result = Path.Combine(GpsForm.Folder, "TEMP_GPS.txt");
-			File.Delete(result);
+			File.Delete(GpsForm.Result);
 			var area = new[] { "10;30;36;N", "170;0;0;E", "5;0;0;S", "170;0;0;W" };
 			var earlier = Windows();
 			// Not read: the program that APMgr starts would hold its output open.
@@ -144,9 +141,9 @@ namespace WebBrowser_1.Tests
 				window = Windows().Except(earlier).FirstOrDefault();
 			GpsForm.Wait(3000);
 			Run("xdotool", "mousemove --window " + window + " 643 656 click 1");
-			for (var wait = 0; wait < 100 && !File.Exists(result); wait++)
+			for (var wait = 0; wait < 100 && !File.Exists(GpsForm.Result); wait++)
 				GpsForm.Wait(100);
-			Assert.Equal(string.Join("|", area), File.ReadAllText(result).Trim());
+			Assert.Equal(string.Join("|", area), File.ReadAllText(GpsForm.Result).Trim());
 		}
 	}
 }

@@ -47,6 +47,9 @@ namespace WebBrowser_1.Tests
 	internal class GpsForm : IDisposable
 	{
 		public static readonly string Folder = Path.GetDirectoryName(typeof(GpsForm).Assembly.Location);
+		// What Save and Exit writes beside the program: the area, and its north-west point.
+		public static readonly string Result = Path.Combine(Folder, "TEMP_GPS.txt");
+		public static readonly string SavedPoint = Path.Combine(Folder, "Default_GPS_Point.txt");
 		public readonly Form1 Form = new Form1();
 		public readonly List<string> Messages = new List<string>();
 		private readonly System.Windows.Forms.Timer closer = new System.Windows.Forms.Timer { Interval = 100 };

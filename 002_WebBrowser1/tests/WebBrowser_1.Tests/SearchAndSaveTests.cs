@@ -116,13 +116,11 @@ namespace WebBrowser_1.Tests
 	// Save and Exit, and Exit without Save.
 	public class SaveTests : IDisposable
 	{
-		private static readonly string Result = Path.Combine(GpsForm.Folder, "TEMP_GPS.txt");
-		private static readonly string SavedPoint = Path.Combine(GpsForm.Folder, "Default_GPS_Point.txt");
 		private readonly GpsForm gps;
 
 		public SaveTests()
 		{
-			File.Delete(SavedPoint);
+			File.Delete(GpsForm.SavedPoint);
 			gps = new GpsForm();
 		}
 
@@ -134,8 +132,8 @@ namespace WebBrowser_1.Tests
 			MapTests.PickArea(gps, 100, 100);
 			gps.Click("btnSaveAndExit");
 			Assert.True(gps.Form.IsDisposed);
-			Assert.Equal("24;41;52.12;N|119;57;37.85;E|22;41;52.12;N|121;57;37.85;E", File.ReadAllText(Result).Trim());
-			Assert.Equal("24.69781|119.960515", File.ReadAllText(SavedPoint).Trim());
+			Assert.Equal("24;41;52.12;N|119;57;37.85;E|22;41;52.12;N|121;57;37.85;E", File.ReadAllText(GpsForm.Result).Trim());
+			Assert.Equal("24.69781|119.960515", File.ReadAllText(GpsForm.SavedPoint).Trim());
 		}
 
 		[Fact]
@@ -143,7 +141,7 @@ namespace WebBrowser_1.Tests
 		{
 			gps.Click("btnSaveAndExit");
 			Assert.True(gps.Form.IsDisposed);
-			Assert.False(File.Exists(Result) || File.Exists(SavedPoint));
+			Assert.False(File.Exists(GpsForm.Result) || File.Exists(GpsForm.SavedPoint));
 		}
 
 		[Fact]
@@ -152,7 +150,7 @@ namespace WebBrowser_1.Tests
 			MapTests.PickArea(gps, 100, 100);
 			gps.Click("btnExit");
 			Assert.True(gps.Form.IsDisposed);
-			Assert.False(File.Exists(Result) || File.Exists(SavedPoint));
+			Assert.False(File.Exists(GpsForm.Result) || File.Exists(GpsForm.SavedPoint));
 		}
 	}
 }
