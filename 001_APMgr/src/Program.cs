@@ -14,7 +14,7 @@ namespace APMgr
 			{
 				foreach (var p in Process.GetProcesses())
 				{
-					var pName = Path.GetFileName(args[0]);
+					var pName = Path.GetFileName(args[0].Replace("__qwerty__", " "));
 					// ProcessName omits ".exe", so it is stripped before comparing.
 					pName = pName.Replace(".exe", "");
 					if (p.ProcessName == pName)
@@ -30,7 +30,8 @@ namespace APMgr
 					Console.WriteLine(p.StartInfo.FileName + "\n");
 					for (var i = 1; i < args.Length; ++i)
 					{
-						p.StartInfo.Arguments += args[i];
+						// An argument with a space or a quote is quoted, so it reaches the program whole.
+						p.StartInfo.Arguments += args[i].IndexOfAny(new[] { ' ', '"' }) < 0 ? args[i] : "\"" + args[i].Replace("\"", "\\\"") + "\"";
 						p.StartInfo.Arguments += " ";
 					}
 					p.StartInfo.Arguments = p.StartInfo.Arguments.Trim();

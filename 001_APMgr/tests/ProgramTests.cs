@@ -71,9 +71,11 @@ namespace APMgr.Tests
 		{
 			var name = "ap m" + Process.GetCurrentProcess().Id;
 			var path = CopyOfSleep(name);
+			var old = Process.Start(path, "300");
 
 			RunAPMgr(path.Replace(" ", "__qwerty__"), "302");
 
+			Assert.True(old.WaitForExit(5000));
 			Assert.Equal(path + " 302", CommandLine(Assert.Single(Running(name))));
 		}
 
