@@ -34,8 +34,7 @@ def answer(query):
 
 
 class Handler(BaseHTTPRequestHandler):
-    # HTTP/1.0 with no Content-Length: the body ends where the connection closes, which
-    # frees Mono's connection even though Form1 never closes its response streams.
+    # HTTP/1.0 with no Content-Length: the body ends where the connection closes.
     def do_GET(self):
         query = parse_qs(urlsplit(self.path).query).get("q", [""])[0]
         self.send_response(200)

@@ -19,10 +19,11 @@ namespace Mono.WebKit
 	{
 		private Document document;
 		private Navigation navigation;
+		private Control control;
 
 		public bool Load(IntPtr handle, int width, int height)
 		{
-			var control = Control.FromHandle(handle);
+			control = Control.FromHandle(handle);
 			control.MouseUp += (sender, e) => Mouse("click", e, d => d.RaiseClick());
 			control.MouseMove += (sender, e) => Mouse("mousemove", e, d => d.RaiseMouseMove());
 			navigation = new Navigation(this);
@@ -38,22 +39,34 @@ namespace Mono.WebKit
 			raise(document);
 		}
 
+		// As an engine does, the page loads after Navigate has returned, from the form's loop.
 		internal void Open(string address)
 		{
 			var path = Path.GetFullPath(address.Replace('\\', '/'));
 			var uri = new Uri(path).AbsoluteUri;
 			LoadStarted?.Invoke(this, new LoadStartedEventArgs(uri, ""));
-			var html = File.ReadAllText(path);
-			var context = BrowsingContext.New(Configuration.Default.WithJs());
-			// Off the UI thread, so that AngleSharp's awaits do not wait for the form's loop.
-			var page = Task.Run(() => context.OpenAsync(request => request.Content(html).Address(uri))).Result;
-			document = new Document(page);
-			LoadCommited?.Invoke(this, new LoadCommitedEventArgs(uri));
+			control.BeginInvoke(new Action(() =>
+			{
+				var html = File.ReadAllText(path);
+				var context = BrowsingContext.New(Configuration.Default.WithJs());
+				// Off the UI thread, so that AngleSharp's awaits do not wait for the form's loop.
+				var page = Task.Run(() => context.OpenAsync(request => request.Content(html).Address(uri))).Result;
+				document = new Document(page);
+				LoadCommited?.Invoke(this, new LoadCommitedEventArgs(uri));
+				Finish();
+			}));
+		}
+
+		// Mono's WebBrowser reloads whenever its form is disabled or enabled again, as a message
+		// box does. A reload keeps the page as it is, but, as an engine's reload, leaves the form's
+		// handlers behind on the old document.
+		internal void Reload()
+		{
+			document = new Document(document.Page);
 			Finish();
 		}
 
-		// A reload keeps the page, and the form's handlers on its document, as they are.
-		internal void Finish() => LoadFinished?.Invoke(this, new LoadFinishedEventArgs(document.Page.Url));
+		private void Finish() => LoadFinished?.Invoke(this, new LoadFinishedEventArgs(document.Page.Url));
 
 		public IDocument Document => document;
 		public INavigation Navigation => navigation;
@@ -109,8 +122,8 @@ namespace Mono.WebKit
 
 		public void Go(string url) => browser.Open(url);
 		public void Go(string url, LoadFlags flags) => browser.Open(url);
-		public void Reload() => browser.Finish();
-		public void Reload(ReloadOption option) => browser.Finish();
+		public void Reload() => browser.Reload();
+		public void Reload(ReloadOption option) => browser.Reload();
 
 		public bool CanGoBack => throw Unsupported();
 		public bool CanGoForward => throw Unsupported();

@@ -1658,9 +1658,14 @@ namespace WebBrowser_1
 			// and Exit wrote it in this run.
 			if(File.Exists(Application.StartupPath + "\\TEMP_GPS.txt"))
 				File.Delete(Application.StartupPath + "\\TEMP_GPS.txt");
+			// Navigate returns before the page has loaded, so the handlers go on its document
+			// once it has.
+			webBrowser1.DocumentCompleted += delegate
+			{
+				webBrowser1.Document.Click += new HtmlElementEventHandler(Document_Click);
+				webBrowser1.Document.MouseMove += new HtmlElementEventHandler(Document_MouseMove);
+			};
 			webBrowser1.Navigate(Application.StartupPath  + "\\GPSBrowser.htm");
-			webBrowser1.Document.Click += new HtmlElementEventHandler(Document_Click);
-			webBrowser1.Document.MouseMove += new HtmlElementEventHandler(Document_MouseMove);
 			// The panel SizeChanged handler fires during InitializeComponent, before the page is
 			// loaded. This flag keeps it from acting until now.
 			bFormInitialized = true;
@@ -1759,7 +1764,6 @@ namespace WebBrowser_1
 								break;
 							case "SearchAddressBtn":
 								stbutton = doc.All[i];
-								stbutton.InvokeMember("onclick");
 								bActionFlag = true;
 								break;
 							default:
@@ -1788,7 +1792,7 @@ namespace WebBrowser_1
 				string output = "csv";
 				string key = "YOUR_MAPS_API_KEY";
 
-				string tempUrl = string.Format("http://maps.google.com/maps/geo?q={0}&output={1}&key={2}",input,output,key);
+				string tempUrl = string.Format("http://maps.google.com/maps/geo?q={0}&output={1}&key={2}",Uri.EscapeDataString(input),output,key);
 
 				//源网页
 				WebClient wc = new WebClient();
@@ -1798,6 +1802,8 @@ namespace WebBrowser_1
 				Stream source = wc.OpenRead(tempUrl);
 				StreamReader sourceReader = new StreamReader(source,Encoding.UTF8);
 				string sourceCode = sourceReader.ReadToEnd().ToString();
+				sourceReader.Close();
+				wc.Dispose();
 				// The reply is comma separated, and fields 2 and 3 are read as latitude and
 				// longitude. A shorter reply throws and ends in the message box below.
 				string[] sourceCodes = sourceCode.Split(',');
@@ -1974,6 +1980,8 @@ namespace WebBrowser_1
 			Stream source = wc.OpenRead(tempUrl);
 			StreamReader sourceReader = new StreamReader(source,Encoding.UTF8);
 			string sourceCode = sourceReader.ReadToEnd().ToString();
+			sourceReader.Close();
+			wc.Dispose();
 			string[] sourceCodes = sourceCode.Split(',');
 			txtBox_ResultAddress.Text = "";
 			// Fields from index 2 on form the address. They are joined with the separating commas

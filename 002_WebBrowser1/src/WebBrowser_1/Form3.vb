@@ -24,8 +24,8 @@ Public Class Form3
             ' chama a função que extrai os links do HTML
             listaLinks = extraiLinks(txtHTML.Text)
             ' exibe os links extraídos do HTML
+            lbLinks.Items.Clear()
             For i = 0 To listaLinks.Count - 1
-                ' The list is never cleared, so each click appends every link again.
                 lbLinks.Items.Add(listaLinks(i).ToString())
             Next
         Catch ex As Exception
@@ -41,8 +41,8 @@ Public Class Form3
             ' chama a função que extrai as imagens do HTML
             listaImagens = extraiImagens(txtHTML.Text)
             ' exibe as imagens extraídas do HTML
+            lbImagens.Items.Clear()
             For i = 0 To listaImagens.Count - 1
-                ' The list is never cleared, so each click appends every image again.
                 lbImagens.Items.Add(listaImagens(i).ToString())
             Next
         Catch ex As Exception
@@ -53,13 +53,14 @@ Public Class Form3
     Function pegaHTML(ByVal URL As String) As String
         Dim req As String
         Try
-            Dim objWC As WebClient = New WebClient()
-            ' faz o download dos bytes
-            Dim bytes_Response() As Byte = objWC.DownloadData(URL)
-            Dim bytes_Data() As Byte = bytes_Response
-            ' transforma em string
-            req = New UTF8Encoding().GetString(bytes_Data)
-            Return req
+            Using objWC As WebClient = New WebClient()
+                ' faz o download dos bytes
+                Dim bytes_Response() As Byte = objWC.DownloadData(URL)
+                Dim bytes_Data() As Byte = bytes_Response
+                ' transforma em string
+                req = New UTF8Encoding().GetString(bytes_Data)
+                Return req
+            End Using
         Catch ex As Exception
             Throw ex
         End Try
@@ -71,7 +72,7 @@ Public Class Form3
         Dim LINK As String
         Try
             ' localiza as TAGS A e procura por suas ocorrências
-            Dim oReg As New Regex("a.*href\s*=\s*(?:""(?<1>[^""]*)""|(?<1>\S+))", RegexOptions.IgnoreCase Or RegexOptions.Compiled)
+            Dim oReg As New Regex("a.*?href\s*=\s*(?:""(?<1>[^""]*)""|(?<1>[^\s>]+))", RegexOptions.IgnoreCase Or RegexOptions.Compiled)
             matches = oReg.Match(HTML)
             While matches.Success
                 ' separa o link da tag
@@ -93,7 +94,7 @@ Public Class Form3
         Dim LINK As String
         Try
             ' localiza as TAGS IMG e procura por suas ocorrências
-            Dim oReg As New Regex("img.*src\s*=\s*(?:""(?<1>[^""]*)""|(?<1>\S+))", RegexOptions.IgnoreCase Or RegexOptions.Compiled)
+            Dim oReg As New Regex("img.*?src\s*=\s*(?:""(?<1>[^""]*)""|(?<1>[^\s>]+))", RegexOptions.IgnoreCase Or RegexOptions.Compiled)
             matches = oReg.Match(HTML)
             While matches.Success
                 ' separa o caminho da imagem do restante da tag

@@ -8,6 +8,7 @@ Namespace WebBrowser_1.Tests
             "<p><img src=""logo.png""></p>" & vbLf &
             "<a class=x href=/two>Two</a>" & vbLf &
             "<img alt=""b"" src=""/img/b.gif"">" & vbLf &
+            "<a href=""/three"">3</a><a href=/four><img src=""c.png""><img src=d.png></a>" & vbLf &
             "</body></html>"
 
         Private ReadOnly form As New Form3()
@@ -64,10 +65,10 @@ Namespace WebBrowser_1.Tests
             Assert.Equal(Page, Control(Of TextBox)("txtHTML").Text)
 
             Click("btnExtraiLinks")
-            Assert.Equal({"http://site.example/one", "/two>Two</a>"}, Control(Of ListBox)("lbLinks").Items.Cast(Of String)())
+            Assert.Equal({"http://site.example/one", "/two", "/three", "/four"}, Control(Of ListBox)("lbLinks").Items.Cast(Of String)())
 
             Click("btnExtraiImagens")
-            Assert.Equal({"logo.png", "/img/b.gif"}, Control(Of ListBox)("lbImagens").Items.Cast(Of String)())
+            Assert.Equal({"logo.png", "/img/b.gif", "c.png", "d.png"}, Control(Of ListBox)("lbImagens").Items.Cast(Of String)())
             Assert.Empty(messages)
         End Sub
 

@@ -56,6 +56,16 @@ namespace WebBrowser_1.Tests
 			Assert.Equal(corners, gps.Corners);
 		}
 
+		// Under Mono a message box disables the form, which reloads the page: the clicks follow.
+		[Fact]
+		public void AfterAMessageBoxTwoClicksStillPickTheArea()
+		{
+			gps["txtBox_QueryLng"] = "east";
+			gps.Click("btnLocationSearch");
+			PickArea(gps, -100, -100);
+			Assert.Equal(new[] { "24.697810", "22.697810" }, new[] { gps["txtBox_Point_TL_Lat"], gps["txtBox_Point_BR_Lat"] });
+		}
+
 		[Fact]
 		public void CancelClearsTheCorners()
 		{
