@@ -1735,7 +1735,7 @@ namespace WebBrowser_1
 			}
 			catch(Exception err)
 			{
-				MessageBox.Show(err.Message.ToString());
+				MessageBox.Show(err.Message);
 				this.Opacity = 100;
 			}
 
@@ -1801,7 +1801,7 @@ namespace WebBrowser_1
 				wc.Headers.Add("User-Agent","Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; SV1; Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; SV1) ; .NET CLR 2.0.50727; .NET CLR 1.1.4322; .NET CLR 3.0.04506.30; .NET CLR 3.0.04506.648; .NET CLR 3.5.21022;)");
 				Stream source = wc.OpenRead(tempUrl);
 				StreamReader sourceReader = new StreamReader(source,Encoding.UTF8);
-				string sourceCode = sourceReader.ReadToEnd().ToString();
+				string sourceCode = sourceReader.ReadToEnd();
 				sourceReader.Close();
 				wc.Dispose();
 				// The reply is comma separated, and fields 2 and 3 are read as latitude and
@@ -1979,7 +1979,7 @@ namespace WebBrowser_1
 			wc.Headers.Add("User-Agent","Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; SV1; Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.1; SV1) ; .NET CLR 2.0.50727; .NET CLR 1.1.4322; .NET CLR 3.0.04506.30; .NET CLR 3.0.04506.648; .NET CLR 3.5.21022;)");
 			Stream source = wc.OpenRead(tempUrl);
 			StreamReader sourceReader = new StreamReader(source,Encoding.UTF8);
-			string sourceCode = sourceReader.ReadToEnd().ToString();
+			string sourceCode = sourceReader.ReadToEnd();
 			sourceReader.Close();
 			wc.Dispose();
 			string[] sourceCodes = sourceCode.Split(',');
@@ -1988,7 +1988,7 @@ namespace WebBrowser_1
 			// dropped.
 			for(int i=2;i<sourceCodes.Length;i++)
 			{
-				txtBox_ResultAddress.Text += sourceCodes[i].ToString();
+				txtBox_ResultAddress.Text += sourceCodes[i];
 			}
 			
 			// The conversion reads txtBox_ResultLat and txtBox_ResultLng, so every caller must
@@ -2031,7 +2031,7 @@ namespace WebBrowser_1
 			}
 			catch(Exception er)
 			{
-				MessageBox.Show(er.Message.ToString()+"\r\nInput string error! Please check again.");
+				MessageBox.Show(er.Message+"\r\nInput string error! Please check again.");
 			}
 		}
 
@@ -2116,7 +2116,7 @@ namespace WebBrowser_1
 			// keeping whatever follows "value". A value containing a space is cut at it, and any
 			// quoting in the markup stays in the string. If no value attribute is found, Timer_Lng
 			// keeps its previous content.
-			Timer_Item = (webBrowser1.Document.GetElementById("location_Lng").OuterHtml).ToString().Split(' ');
+			Timer_Item = webBrowser1.Document.GetElementById("location_Lng").OuterHtml.Split(' ');
 
 
 			foreach(string Item in Timer_Item)
@@ -2127,7 +2127,7 @@ namespace WebBrowser_1
 					Timer_Lng = Timer_SubStr[1];
 				}  
 			}
-			Timer_Item = (webBrowser1.Document.GetElementById("location_Lat").OuterHtml).ToString().Split(' ');
+			Timer_Item = webBrowser1.Document.GetElementById("location_Lat").OuterHtml.Split(' ');
 			foreach(string Item in Timer_Item)
 			{
 				Timer_SubStr = Item.Split('=');
@@ -2147,7 +2147,7 @@ namespace WebBrowser_1
 				// btnSaveAndExit_Click sorts the corners.
 				if(SetAreaState == 0)
 				{
-					Timer_Item = (webBrowser1.Document.GetElementById("point_1_Lng").OuterHtml).ToString().Split(' ');
+					Timer_Item = webBrowser1.Document.GetElementById("point_1_Lng").OuterHtml.Split(' ');
 					foreach(string Item in Timer_Item)
 					{
 						Timer_SubStr = Item.Split('=');
@@ -2156,7 +2156,7 @@ namespace WebBrowser_1
 							Timer_Lng = Timer_SubStr[1];
 						}  
 					}
-					Timer_Item = (webBrowser1.Document.GetElementById("point_1_Lat").OuterHtml).ToString().Split(' ');
+					Timer_Item = webBrowser1.Document.GetElementById("point_1_Lat").OuterHtml.Split(' ');
 					foreach(string Item in Timer_Item)
 					{
 						Timer_SubStr = Item.Split('=');
@@ -2186,7 +2186,7 @@ namespace WebBrowser_1
 				}
 				else
 				{
-					Timer_Item = (webBrowser1.Document.GetElementById("point_2_Lng").OuterHtml).ToString().Split(' ');
+					Timer_Item = webBrowser1.Document.GetElementById("point_2_Lng").OuterHtml.Split(' ');
 					foreach(string Item in Timer_Item)
 					{
 						Timer_SubStr = Item.Split('=');
@@ -2195,7 +2195,7 @@ namespace WebBrowser_1
 							Timer_Lng = Timer_SubStr[1];
 						}  
 					}
-					Timer_Item = (webBrowser1.Document.GetElementById("point_2_Lat").OuterHtml).ToString().Split(' ');
+					Timer_Item = webBrowser1.Document.GetElementById("point_2_Lat").OuterHtml.Split(' ');
 					foreach(string Item in Timer_Item)
 					{
 						Timer_SubStr = Item.Split('=');
@@ -2539,7 +2539,7 @@ namespace WebBrowser_1
 
 			catch(Exception err)
 			{
-				MessageBox.Show(err.Message.ToString());
+				MessageBox.Show(err.Message);
 				this.Opacity = 100;
 			}
 
