@@ -51,15 +51,12 @@ Public Class Form3
     End Sub
 
     Function pegaHTML(ByVal URL As String) As String
-        Dim req As String
         Try
             Using objWC As WebClient = New WebClient()
                 ' faz o download dos bytes
                 Dim bytes_Response() As Byte = objWC.DownloadData(URL)
-                Dim bytes_Data() As Byte = bytes_Response
                 ' transforma em string
-                req = New UTF8Encoding().GetString(bytes_Data)
-                Return req
+                Return New UTF8Encoding().GetString(bytes_Response)
             End Using
         Catch ex As Exception
             Throw ex
