@@ -7,7 +7,7 @@ using Xunit;
 
 namespace WebBrowser_1.Tests
 {
-	// The map jobs: start, a click, an area's two corners, Cancel and the map's size. The map's
+	// What the map does: start, a click, an area's two corners, Cancel and the map's size. The map's
 	// centre at start is 23.69781, 120.960515, and 100 pixels are one degree.
 	public class MapTests : IDisposable
 	{
