@@ -59,9 +59,11 @@ namespace Mono.WebKit
 
 		// Mono's WebBrowser reloads whenever its form is disabled or enabled again, as a message
 		// box does. A reload keeps the page as it is, but, as an engine's reload, leaves the form's
-		// handlers behind on the old document.
+		// handlers behind on the old document. Before the page has loaded there is nothing to reload.
 		internal void Reload()
 		{
+			if (document == null)
+				return;
 			document = new Document(document.Page);
 			Finish();
 		}

@@ -91,14 +91,15 @@ namespace WebBrowser_1.Tests
 		internal const string Child = "FORM1_AREA_START";
 
 		// In a copy of this executable started with the four arguments: after the form's start-up
-		// timer, clicks the map's centre and prints the top-left corner and the clicked point.
+		// timer, clicks the map's centre and prints any messages, the top-left corner and the
+		// clicked point.
 		internal static int RunChild()
 		{
 			using (var gps = new GpsForm())
 			{
 				GpsForm.Wait(2000);
 				gps.ClickMapCentre();
-				Console.Write(string.Join("|", gps["txtBox_Point_TL_Lat"], gps["txtBox_Point_TL_Lng"], gps["txtBox_ResultLat"], gps["txtBox_ResultLng"]));
+				Console.Write(string.Join("|", gps.Messages.Concat(new[] { gps["txtBox_Point_TL_Lat"], gps["txtBox_Point_TL_Lng"], gps["txtBox_ResultLat"], gps["txtBox_ResultLng"] })));
 			}
 			return 0;
 		}
@@ -119,8 +120,8 @@ namespace WebBrowser_1.Tests
 		private static string[] Windows() =>
 			Run("xdotool", "search --onlyvisible --name \"^GPS Location$\"").Split(new[] { '\n' }, StringSplitOptions.RemoveEmptyEntries);
 
-		private static string StartWithZeros() =>
-			Run("mono", "\"" + typeof(GpsForm).Assembly.Location + "\" 0;0;0.00;N 0;0;0.00;E 0;0;0.00;N 0;0;0.00;E", true);
+		private static string Start(string area) => Run("mono", "\"" + typeof(GpsForm).Assembly.Location + "\" " + area, true);
+		private static string StartWithZeros() => Start("0;0;0.00;N 0;0;0.00;E 0;0;0.00;N 0;0;0.00;E");
 
 		[Fact]
 		public void FourZeroArgumentsUseTheSavedPoint()
@@ -134,6 +135,14 @@ namespace WebBrowser_1.Tests
 		{
 			File.Delete(GpsForm.SavedPoint);
 			Assert.Equal("23.69781|120.960515|23.697810|120.960515", StartWithZeros());
+		}
+
+		// A message box shown before the page has loaded makes the engine reload a page it has not got.
+		[Fact]
+		public void AnAreaWithTooFewFieldsShowsTheErrorAndTheMapStillWorks()
+		{
+			File.Delete(GpsForm.SavedPoint);
+			Assert.Equal("Index was outside the bounds of the array.|||23.697810|120.960515", Start("10;30 170;0;0;E x y"));
 		}
 
 		// The real program, restarted by APMgr with an area across the 180th meridian, then a real
